@@ -1,0 +1,13 @@
+-- アイテムマスタ
+CREATE TABLE M_02_ITEM (
+    ITEM区分 NVARCHAR(10) NOT NULL,
+    ITEMCD INT NOT NULL,
+    名称 NVARCHAR(50),
+    略称 NVARCHAR(20),
+    カナ名称 NVARCHAR(50),
+    有効FLG INT,
+    見出区分 INT NOT NULL DEFAULT 0,
+    削除済FLG INT,
+    表示順 INT,
+    PRIMARY KEY (ITEM区分, ITEMCD)
+);
