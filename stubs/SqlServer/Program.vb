@@ -38,34 +38,33 @@ Module Program
         Using client
             Dim stream = client.GetStream()
             Dim bytType As Byte
-            Dim msg As Byte() = ReadMessage(stream, bytType)
-            While msg IsNot Nothing
-                Select Case bytType
-                    Case &H12
-                        Send(stream, New Byte() {0, 0, &H1A, 0, 6, 1, 0, &H20, 0, 1, 2, 0, &H21, 0, 1, 3, 0, &H22, 0, 0,
-                                                 4, 0, &H22, 0, 1, &HFF, &HF, 0, 7, &HD0, 0, 0, 2, 0, 0})
-                    Case &H10
-                        Send(stream, LoginReply())
-                    Case &H3
-                        Send(stream, Execute(msg))
-                End Select
-                msg = ReadMessage(stream, bytType)
-            End While
+            Try
+                Do
+                    Dim msg As Byte() = ReadMessage(stream, bytType)
+                    Select Case bytType
+                        Case &H12
+                            Send(stream, New Byte() {0, 0, &H1A, 0, 6, 1, 0, &H20, 0, 1, 2, 0, &H21, 0, 1, 3, 0, &H22, 0, 0,
+                                                     4, 0, &H22, 0, 1, &HFF, &HF, 0, 7, &HD0, 0, 0, 2, 0, 0})
+                        Case &H10
+                            Send(stream, LoginReply())
+                        Case &H3
+                            Send(stream, Execute(msg))
+                    End Select
+                Loop
+            Catch ex As IOException
+                ' the client closed the connection
+            End Try
         End Using
 
     End Sub
 
-    ' Reads packets up to the one whose status has the end-of-message bit; Nothing once closed.
+    ' Reads packets up to the one whose status has the end-of-message bit.
     Private Function ReadMessage(ByVal stream As Stream, ByRef bytType As Byte) As Byte()
 
         Dim msg As New MemoryStream
         Dim header(7) As Byte
         Do
-            Try
-                stream.ReadExactly(header)
-            Catch ex As Exception When TypeOf ex Is EndOfStreamException OrElse TypeOf ex Is IOException
-                Return Nothing
-            End Try
+            stream.ReadExactly(header)
             bytType = header(0)
             Dim body((header(2) * 256 + header(3)) - 9) As Byte
             stream.ReadExactly(body)
