@@ -7,6 +7,7 @@
 Module Program
 
     Private ReadOnly Collation As Byte() = {&H11, &H4, &HD0, 0, 0}
+    Private ReadOnly ServerName As Byte() = Encoding.Unicode.GetBytes("SqlServerStub")
     Private m_Db As SqliteConnection
 
     Sub Main(ByVal args() As String)
@@ -93,9 +94,8 @@ Module Program
         Dim ms As New MemoryStream
         Dim w As New BinaryWriter(ms)
         w.Write(New Byte() {&HE3, 8, 0, 7, 5}) : w.Write(Collation) : w.Write(CByte(0))   ' ENVCHANGE collation
-        Dim name = Encoding.Unicode.GetBytes("SqlServerStub")
-        w.Write(CByte(&HAD)) : w.Write(CShort(10 + name.Length))                         ' LOGINACK
-        w.Write(New Byte() {1, &H74, 0, 0, 4, CByte(name.Length \ 2)}) : w.Write(name)
+        w.Write(CByte(&HAD)) : w.Write(CShort(10 + ServerName.Length))                   ' LOGINACK
+        w.Write(New Byte() {1, &H74, 0, 0, 4, CByte(ServerName.Length \ 2)}) : w.Write(ServerName)
         w.Write(New Byte() {1, 0, 0, 0})
         WriteDone(w, 0, 0, 0)
         Return ms.ToArray()
@@ -138,10 +138,9 @@ Module Program
         Catch ex As Exception
             ms.SetLength(0)
             Dim text = Encoding.Unicode.GetBytes(ex.Message)
-            Dim server = Encoding.Unicode.GetBytes("SqlServerStub")
-            w.Write(CByte(&HAA)) : w.Write(CShort(15 + text.Length + server.Length))          ' ERROR
+            w.Write(CByte(&HAA)) : w.Write(CShort(15 + text.Length + ServerName.Length))      ' ERROR
             w.Write(50000) : w.Write(New Byte() {1, 16}) : w.Write(CShort(text.Length \ 2)) : w.Write(text)
-            w.Write(CByte(server.Length \ 2)) : w.Write(server) : w.Write(CByte(0)) : w.Write(0)
+            w.Write(CByte(ServerName.Length \ 2)) : w.Write(ServerName) : w.Write(CByte(0)) : w.Write(0)
             WriteDone(w, 2, 0, 0)
         End Try
         Return ms.ToArray()
