@@ -114,38 +114,42 @@ Public Class Dia_アイテム検索
         '
         sqlconn = New SqlClient.SqlConnection(Me.m_Local.strConnectionString)
         sqlconn.Open()
-        sqlCmd = New SqlClient.SqlCommand(strSQL, sqlconn)
-        ' Nothing is replaced by an empty string so the parameter always carries a value.
-        sqlCmd.Parameters.AddWithValue("@ITEMKBN", If(Me.m_Local.strアイテム区分, ""))
-        sqlDatareader = sqlCmd.ExecuteReader()
-        sqlCmd.Dispose()
-        '
-        dgv_一覧.Rows.Clear()
-        While sqlDatareader.Read = True
-            Str(0) = sqlDatareader.Item("コード").ToString()
-            Str(1) = sqlDatareader.Item("名称").ToString()
-            Str(2) = sqlDatareader.Item("略称").ToString()
-            Str(3) = sqlDatareader.Item("カナ名称").ToString()
-            Str(4) = sqlDatareader.Item("有効FLG").ToString()
-            ' A NULL 有効FLG reads as empty text, which Val turns into 0, so it shows as ◎; values
-            ' other than 0 and 1 show blank.
-            Select Case Val(Str(4))
-                Case 0
-                    Str(4) = "◎"
-                Case 1
-                    Str(4) = "×"
-                Case Else
-                    Str(4) = ""
-            End Select
+        ' 読込中の例外でも接続を閉じてプールに戻す
+        Try
+            sqlCmd = New SqlClient.SqlCommand(strSQL, sqlconn)
+            ' Nothing is replaced by an empty string so the parameter always carries a value.
+            sqlCmd.Parameters.AddWithValue("@ITEMKBN", If(Me.m_Local.strアイテム区分, ""))
+            sqlDatareader = sqlCmd.ExecuteReader()
+            sqlCmd.Dispose()
+            '
+            dgv_一覧.Rows.Clear()
+            While sqlDatareader.Read = True
+                Str(0) = sqlDatareader.Item("コード").ToString()
+                Str(1) = sqlDatareader.Item("名称").ToString()
+                Str(2) = sqlDatareader.Item("略称").ToString()
+                Str(3) = sqlDatareader.Item("カナ名称").ToString()
+                Str(4) = sqlDatareader.Item("有効FLG").ToString()
+                ' A NULL 有効FLG reads as empty text, which Val turns into 0, so it shows as ◎; values
+                ' other than 0 and 1 show blank.
+                Select Case Val(Str(4))
+                    Case 0
+                        Str(4) = "◎"
+                    Case 1
+                        Str(4) = "×"
+                    Case Else
+                        Str(4) = ""
+                End Select
 
-            With dgv_一覧.Rows
-                .Add(Str(0), Str(1), Str(2), Str(3), Str(4))
-            End With
-        End While
-        ' データセットのクローズ
-        sqlDatareader.Close()
-        '
-        sqlconn.Close()
+                With dgv_一覧.Rows
+                    .Add(Str(0), Str(1), Str(2), Str(3), Str(4))
+                End With
+            End While
+            ' データセットのクローズ
+            sqlDatareader.Close()
+            '
+        Finally
+            sqlconn.Close()
+        End Try
         ' データグリッドビュー選択解除
         dgv_一覧.ClearSelection()
         ' 登録件数指定
