@@ -167,7 +167,7 @@ Public Class Dia_アイテム検索
     ''' KeyPreview on the form routes these keys here before the focused control; F12 and Escape
     ''' both close without a choice.
     ''' </summary>
-    Private Sub Dia9001_アイテム検索_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Dia_アイテム検索_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         Select Case e.KeyCode
             Case Keys.F1 ' 選択
@@ -183,7 +183,7 @@ Public Class Dia_アイテム検索
     ''' <summary>
     ''' The property setters are read here, so the caller must assign them before showing the form.
     ''' </summary>
-    Private Sub Dia9001_アイテム検索_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub Dia_アイテム検索_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Init_Form()
         Set_一覧()
