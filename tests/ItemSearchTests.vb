@@ -76,7 +76,7 @@ Public Class ItemSearchTests
     End Function
 
     <Fact>
-    Public Sub J1_ListsOnlyActiveItemsOfTheClassInDisplayOrder()
+    Public Sub ListsOnlyActiveItemsOfTheClassInDisplayOrder()
         Dim dlg = Show("01", Sub(d) d.Close())
         Assert.Equal({"107|いちご|イチゴ|イチゴ|◎", "101|りんご|リンゴ|リンゴ|◎"}, Rows(dlg))
         Assert.True(dlg.Grid().Rows(0).Selected)
@@ -85,14 +85,14 @@ Public Class ItemSearchTests
     End Sub
 
     <Fact>
-    Public Sub J2_ListsActiveAndInactiveItemsWith有効区分0()
+    Public Sub ListsActiveAndInactiveItemsWith有効区分0()
         Dim dlg = Show("01", Sub(d) d.Close(), 0)
         Assert.Equal({"107|いちご|イチゴ|イチゴ|◎", "102|みかん|ミカン|ミカン|×", "101|りんご|リンゴ|リンゴ|◎",
                       "104|もも|モモ|モモ|", "103|ぶどう|ブドウ|ブドウ|◎"}, Rows(dlg))
     End Sub
 
     <Fact>
-    Public Sub J3_ChoosesTheCurrentRowWithF1()
+    Public Sub ChoosesTheCurrentRowWithF1()
         Dim dlg = Show("01", Sub(d)
                                  d.Grid().CurrentCell = d.Grid()(0, 1)
                                  d.Press(Keys.F1)
@@ -104,7 +104,7 @@ Public Class ItemSearchTests
     End Sub
 
     <Fact>
-    Public Sub J4_WarnsAndStaysOpenWhenNothingCanBeChosen()
+    Public Sub WarnsAndStaysOpenWhenNothingCanBeChosen()
         Dim strCaption As String = Nothing
         Dim blnOpen As Boolean
         Dim timer As New Timer With {.Interval = 200}
@@ -125,7 +125,7 @@ Public Class ItemSearchTests
     End Sub
 
     <Fact>
-    Public Sub J5_CloseWithEscapeLeavesNoChoice()
+    Public Sub CloseWithEscapeLeavesNoChoice()
         Dim dlg = Show("02", Sub(d) d.Press(Keys.Escape))
         Assert.False(dlg.確定)
         Assert.Equal(0, dlg.アイテムCD)
